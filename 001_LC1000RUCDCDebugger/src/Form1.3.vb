@@ -5,8 +5,6 @@ Imports System.IO.Ports
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Const FLOW_MAX_BUFFER_LEN As Integer = 2 * 100 * 1000
-
 #Region "Log"
 
     Private Sub AddToLog(ByVal dev As DEV_TYPE, ByVal isdata As Boolean, ByVal inorout As RW_TYPE, ByRef data As Byte(), ByVal length As Integer)
