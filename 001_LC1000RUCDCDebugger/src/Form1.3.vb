@@ -237,7 +237,7 @@ EndBinding:
 
 #End Region
 
-    Private Sub btCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCheck.Click
         Dim opfile As OpenFileDialog = New OpenFileDialog()
         Dim opresult As DialogResult = opfile.ShowDialog()
         Dim oBinStream As IO.StreamReader

@@ -103,6 +103,7 @@ Partial Class Form1
         Me.TabPage3 = New System.Windows.Forms.TabPage()
         Me.bt_Clear = New System.Windows.Forms.Button()
         Me.rtb_Log = New System.Windows.Forms.RichTextBox()
+        Me.btCheck = New System.Windows.Forms.Button()
         Me.sp_A = New System.IO.Ports.SerialPort(Me.components)
         Me.sp_B = New System.IO.Ports.SerialPort(Me.components)
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
@@ -1155,6 +1156,7 @@ Partial Class Form1
         '
         Me.TabPage3.Controls.Add(Me.bt_Clear)
         Me.TabPage3.Controls.Add(Me.rtb_Log)
+        Me.TabPage3.Controls.Add(Me.btCheck)
         Me.TabPage3.Location = New System.Drawing.Point(4, 21)
         Me.TabPage3.Name = "TabPage3"
         Me.TabPage3.Size = New System.Drawing.Size(658, 377)
@@ -1178,6 +1180,15 @@ Partial Class Form1
         Me.rtb_Log.Size = New System.Drawing.Size(623, 331)
         Me.rtb_Log.TabIndex = 0
         Me.rtb_Log.Text = ""
+        '
+        'btCheck
+        '
+        Me.btCheck.Location = New System.Drawing.Point(14, 349)
+        Me.btCheck.Name = "btCheck"
+        Me.btCheck.Size = New System.Drawing.Size(75, 23)
+        Me.btCheck.TabIndex = 2
+        Me.btCheck.Text = "Check"
+        Me.btCheck.UseVisualStyleBackColor = True
         '
         'btCloseAll
         '

@@ -8,6 +8,7 @@ Partial Public Class Form1
     Friend WithEvents sp_B As System.IO.Ports.SerialPort
     Friend WithEvents lblTotalDataLength As System.Windows.Forms.Label
     Friend WithEvents btExport As System.Windows.Forms.Button
+    Friend WithEvents btCheck As System.Windows.Forms.Button
     ''' <summary>
     ''' A Windows Forms Timer ticks on the UI thread, so its handler can update controls directly
     ''' but blocks the form while it runs.
