@@ -135,10 +135,11 @@ Public Class CRFUartDevice
     Public Shared Sub DelayMillSecond(ByVal DelayTime As Integer)
         Dim TargetTicket As Integer = My.Computer.Clock.TickCount + DelayTime
         ' Pumps the message loop so the form stays responsive during the wait. Event handlers may
-        ' run inside this call.
+        ' run inside this call. On Mono only a thread that runs a message loop pumps: a worker
+        ' thread's DoEvents there races the form's thread for the X server and can hang both.
         Do
             Threading.Thread.Sleep(1)
-            Application.DoEvents()
+            If Application.MessageLoop OrElse Type.GetType("Mono.Runtime") Is Nothing Then Application.DoEvents()
         Loop While My.Computer.Clock.TickCount <= TargetTicket
     End Sub
 
