@@ -3,7 +3,6 @@
 ' configuration packets, keeps the values of each GET/SET pair and passes every other byte over
 ' the "radio" to the other module's port. Run by stubs/start-devices with libmodemlines.so.
 ' Arguments: the stand-in's ends of the two pseudo-terminal pairs, device A first.
-Imports System.IO.Ports
 
 Module Devices
 

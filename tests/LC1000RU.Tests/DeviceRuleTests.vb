@@ -1,5 +1,3 @@
-Imports System.IO.Ports
-
 ' A pseudo-terminal pair made with socat: CRFUartDevice opens one end, the test answers on the other.
 Public Class PtyPair
     Implements IDisposable

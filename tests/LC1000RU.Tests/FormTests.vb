@@ -1,5 +1,3 @@
-Imports System.IO
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ' One test a job of the CDC Debugger, through Form1 as the program joins it, against the stand-in

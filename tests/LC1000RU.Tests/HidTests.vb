@@ -1,5 +1,3 @@
-Imports LC1000RU_HID_Debugger
-
 ' Part 002: the Declares of mdl_LC1000UDeclare called as its example calls them.
 Public Class HidTests
 

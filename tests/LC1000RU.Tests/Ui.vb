@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Helpers that drive Form1 as a user does: the form is shown, clicks pump the message loop, and
 ' the modal windows that a click opens are answered.
 Module Ui
