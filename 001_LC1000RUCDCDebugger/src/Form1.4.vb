@@ -32,6 +32,17 @@ Partial Public Class Form1
 
         If Not m_TestStarted Then
 
+            ' A start is refused while an earlier worker is still alive, before anything it uses is
+            ' touched. Workers from a previous run can still be draining their last packet.
+            If Not m_ThreadA Is Nothing AndAlso m_ThreadA.IsAlive Then
+                MsgBox("Thread A is running, please wait a moment!")
+                Return
+            End If
+            If Not m_ThreadB Is Nothing AndAlso m_ThreadB.IsAlive Then
+                MsgBox("Thread B is running, please wait a moment!")
+                Return
+            End If
+
             If sp_A.IsOpen Then sp_A.Close()
             If sp_B.IsOpen Then sp_B.Close()
 
@@ -86,16 +97,6 @@ Partial Public Class Form1
 
             ClearAllLog()
 
-            ' A start is refused while an earlier worker still reports Running. Workers from a
-            ' previous run can still be draining their last packet.
-            If Not m_ThreadA Is Nothing AndAlso m_ThreadA.ThreadState = ThreadState.Running Then
-                MsgBox("Thread A is running, please wait a moment!")
-                Return
-            End If
-            If Not m_ThreadB Is Nothing AndAlso m_ThreadB.ThreadState = ThreadState.Running Then
-                MsgBox("Thread B is running, please wait a moment!")
-                Return
-            End If
             ' The events are set before the threads start, so their first WaitOne passes at once.
             m_TestStartEvent_AtoB.Set()
             m_TestStartEvent_BtoA.Set()

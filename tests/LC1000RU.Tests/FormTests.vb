@@ -89,6 +89,11 @@ Public Class FormTests
             Assert.True(Pump(Function() Val(frm.tb_TotalPkts.Text) >= 5 AndAlso Val(frm.tb_TotalPktsB.Text) >= 5, 10000))
             Click(frm.btStart)
             Assert.Equal("Start", frm.btStart.Text)
+            ' A restart with another length while the workers still wind down is refused, and their
+            ' buffers stay as they are.
+            frm.num_PacketLength.Value = 60
+            Assert.Equal({"Thread A is running, please wait a moment!"}, ClickAnswering(frm.btStart))
+            Assert.Equal(50, frm.m_SendBufferA.Length)
             Pump(Function() False, 500)
             Assert.Equal("0", frm.tb_ErrorPkts.Text)
             Assert.Equal("0", frm.tb_ErrorPktsB.Text)
