@@ -112,8 +112,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub combo_SleepTime_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles combo_SleepTime.TextChanged
-        Dim num As Integer = CType(combo_SleepTime.Text, Integer)
-        ' Assigning Text raises TextChanged again, and the value 65535 then passes the check.
+        ' Val reads empty or non-numeric text, met while the field is being edited, as its leading
+        ' number or 0. Assigning Text raises TextChanged again, and the value 65535 then passes.
+        Dim num As Double = Val(combo_SleepTime.Text)
         If num > 65535 Then
             MsgBox("Sleep time must less than 65535.")
             combo_SleepTime.Text = 65535

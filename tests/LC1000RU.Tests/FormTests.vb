@@ -37,6 +37,9 @@ Public Class FormTests
         Dim frm As Form1 = OpenForm()
         Try
             frm.chk_SleepTime.Checked = True
+            ' The field is cleared before the new value is typed.
+            frm.combo_SleepTime.Text = "5"
+            frm.combo_SleepTime.Text = ""
             frm.combo_SleepTime.Text = "512"
             Click(frm.bt_WriteB)
             Assert.Contains("Sleep Time: 512, OK", frm.tb_Info.Text)
