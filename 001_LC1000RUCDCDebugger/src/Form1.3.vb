@@ -253,20 +253,29 @@ EndBinding:
 
         oBinStream = New IO.StreamReader(opfile.FileName, System.Text.Encoding.Default)
         ' The output is the input path with "_bin" appended, and an existing file of that name is
-        ' overwritten.
-        nBinFileStream = New IO.FileStream(opfile.FileName & "_bin", IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+        ' overwritten. If it cannot be made, the input is closed and the reason shown.
+        Try
+            nBinFileStream = New IO.FileStream(opfile.FileName & "_bin", IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+        Catch ex As Exception
+            oBinStream.Close()
+            MsgBox(ex.Message)
+            Return
+        End Try
 
         allContent = oBinStream.ReadToEnd()
         arrLines = Split(allContent, " ")
 
         num = 0
         value = 0
-        ' Each space-separated token is parsed as a hex byte, so "4F" gives 79. Tokens that do not
-        ' parse, such as timestamps or labels, are silently dropped.
+        ' Each space-separated token of two hex digits, as the log writes them, is parsed as a byte,
+        ' so "4F" gives 79. Other tokens, such as timestamps or the device labels A and B, are
+        ' silently dropped.
         For i As Integer = 0 To arrLines.Length - 1 Step 1
             Try
-                value = CType("&h" & arrLines(i), Byte)
-                nBinFileStream.WriteByte(value)
+                If arrLines(i).Length = 2 Then
+                    value = CType("&h" & arrLines(i), Byte)
+                    nBinFileStream.WriteByte(value)
+                End If
             Catch ex As Exception
             End Try
         Next

@@ -203,11 +203,11 @@ Public Class FormTests
     <Fact>
     Public Sub CheckConvertsHexTextToBinary()
         Dim source As String = Path.GetTempFileName()
-        File.WriteAllText(source, "0A FF 10 zz 4F")
+        File.WriteAllText(source, "0A FF 10 zz 4F " & vbCrLf & "9:15:02:017, B - DAT - RD: 4F " & vbCrLf)
         Dim frm As Form1 = OpenForm()
         Try
             Assert.Equal({"Complete!"}, ClickAnswering(frm.btCheck, source))
-            Assert.Equal(New Byte() {&HA, &HFF, &H10, &H4F}, File.ReadAllBytes(source & "_bin"))
+            Assert.Equal(New Byte() {&HA, &HFF, &H10, &H4F, &H4F}, File.ReadAllBytes(source & "_bin"))
         Finally
             frm.Close()
             File.Delete(source)
