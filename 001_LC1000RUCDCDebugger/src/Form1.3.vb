@@ -496,9 +496,9 @@ EndBinding:
                 End Try
             End If
         Else
-            ' Stop only resets the events. The threads notice within 100 ms, and the button
-            ' returns to "Start" only when Timer1 fires after both have exited.
-            m_FlowStart = False
+            ' Stop only resets the events. The threads notice within 100 ms, and m_FlowStart and
+            ' the button return to "Start" only when Timer1 fires after both have exited, so a
+            ' click meanwhile starts no second run.
             m_FlowStartEvent_AtoB.Reset()
             m_FlowStartEvent_BtoA.Reset()
         End If
