@@ -141,7 +141,7 @@ Partial Public Class Form1
 		End If
         If Not m_UartA.SetDeviceIntoConfigMode(1000) Then
             MsgBox("Set Device A Into Config Mode Error!")
-            Return
+            GoTo ErrorHandle
         End If
 		m_UartA.SetDeviceExitFromConfigMode()
 		tb_Info.ForeColor = Color.Green
@@ -159,7 +159,7 @@ ErrorHandle:
 	''' with errDesc.
 	''' </summary>
 	Private Sub bt_ReadA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_ReadA.Click
-		Dim errDesc As String = 0
+		Dim errDesc As String = "Set Device A Into Config Mode Error!"
 		If sp_A.IsOpen Then
 			sp_A.Close()
 		End If
@@ -174,6 +174,10 @@ ErrorHandle:
 		If Not m_UartA.Open(combo_PortA.Text, CInt(combo_UartRate.Text)) Then
 			MsgBox("Open Device A Port Error!")
 			Return
+		End If
+		If Not m_UartA.SetDeviceIntoConfigMode(1000) Then
+			MsgBox("Set Device A Into Config Mode Error!")
+			GoTo ErrorHandle
 		End If
 
 		' Unticked settings are never read, so they print their initial value. A work mode that
@@ -192,14 +196,17 @@ ErrorHandle:
 
 		' Each of these three reads signals failure by returning an empty string, not False. The
 		' later Get calls return a Boolean and fill a ByRef argument.
+		errDesc = "Get IDN Error!"
 		idn = m_UartA.GetIDN()
 		If idn.Length = 0 Then
 			GoTo ErrorHandle
 		End If
+		errDesc = "Get Version Error!"
 		version = m_UartA.GetVersion()
 		If version.Length = 0 Then
 			GoTo ErrorHandle
 		End If
+		errDesc = "Get Local Address Error!"
 		localAddr = m_UartA.GetLocalAddress()
 		If localAddr.Length = 0 Then
 			GoTo ErrorHandle
@@ -430,7 +437,7 @@ ErrorHandle:
 	''' read has succeeded.
 	''' </summary>
 	Private Sub bt_ReadB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_ReadB.Click
-		Dim errDesc As String = 0
+		Dim errDesc As String = "Set Device B Into Config Mode Error!"
 		If sp_B.IsOpen Then
 			sp_B.Close()
 		End If
@@ -465,14 +472,17 @@ ErrorHandle:
 		Dim rfLevel As Integer = 0
         Dim wakeupTime As Byte = 0
 
+		errDesc = "Get IDN Error!"
 		idn = m_UartB.GetIDN()
 		If idn.Length = 0 Then
 			GoTo ErrorHandle
 		End If
+		errDesc = "Get Version Error!"
 		version = m_UartB.GetVersion()
 		If version.Length = 0 Then
 			GoTo ErrorHandle
 		End If
+		errDesc = "Get Local Address Error!"
 		localAddr = m_UartB.GetLocalAddress()
 		If localAddr.Length = 0 Then
 			GoTo ErrorHandle
