@@ -185,7 +185,7 @@ Partial Class Form1
         Me.GroupBox8.Controls.Add(Me.comboPower)
         Me.GroupBox8.Location = New System.Drawing.Point(487, 6)
         Me.GroupBox8.Name = "GroupBox8"
-        Me.GroupBox8.Size = New System.Drawing.Size(157, FLOW_PACKET_LENGTH)
+        Me.GroupBox8.Size = New System.Drawing.Size(157, 100)
         Me.GroupBox8.TabIndex = 9
         Me.GroupBox8.TabStop = False
         Me.GroupBox8.Text = "RF Carrier"
@@ -591,7 +591,7 @@ Partial Class Form1
         Me.GroupBox7.Controls.Add(Me.Label15)
         Me.GroupBox7.Controls.Add(Me.tb_ErrorPktsB)
         Me.GroupBox7.Controls.Add(Me.tb_TotalBytesB)
-        Me.GroupBox7.Location = New System.Drawing.Point(225, FLOW_PACKET_LENGTH)
+        Me.GroupBox7.Location = New System.Drawing.Point(225, 100)
         Me.GroupBox7.Name = "GroupBox7"
         Me.GroupBox7.Size = New System.Drawing.Size(213, 224)
         Me.GroupBox7.TabIndex = 3
@@ -639,7 +639,7 @@ Partial Class Form1
         Me.tb_TotalPktsB.ForeColor = System.Drawing.Color.Green
         Me.tb_TotalPktsB.Location = New System.Drawing.Point(12, 38)
         Me.tb_TotalPktsB.Name = "tb_TotalPktsB"
-        Me.tb_TotalPktsB.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 21)
+        Me.tb_TotalPktsB.Size = New System.Drawing.Size(100, 21)
         Me.tb_TotalPktsB.TabIndex = 0
         '
         'tb_ErrorBytesB
@@ -648,7 +648,7 @@ Partial Class Form1
         Me.tb_ErrorBytesB.ForeColor = System.Drawing.Color.Red
         Me.tb_ErrorBytesB.Location = New System.Drawing.Point(12, 185)
         Me.tb_ErrorBytesB.Name = "tb_ErrorBytesB"
-        Me.tb_ErrorBytesB.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 21)
+        Me.tb_ErrorBytesB.Size = New System.Drawing.Size(100, 21)
         Me.tb_ErrorBytesB.TabIndex = 4
         '
         'Label12
@@ -684,7 +684,7 @@ Partial Class Form1
         Me.tb_ErrorPktsB.ForeColor = System.Drawing.Color.Red
         Me.tb_ErrorPktsB.Location = New System.Drawing.Point(12, 80)
         Me.tb_ErrorPktsB.Name = "tb_ErrorPktsB"
-        Me.tb_ErrorPktsB.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 21)
+        Me.tb_ErrorPktsB.Size = New System.Drawing.Size(100, 21)
         Me.tb_ErrorPktsB.TabIndex = 1
         '
         'tb_TotalBytesB
@@ -693,7 +693,7 @@ Partial Class Form1
         Me.tb_TotalBytesB.ForeColor = System.Drawing.Color.Green
         Me.tb_TotalBytesB.Location = New System.Drawing.Point(12, 142)
         Me.tb_TotalBytesB.Name = "tb_TotalBytesB"
-        Me.tb_TotalBytesB.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 21)
+        Me.tb_TotalBytesB.Size = New System.Drawing.Size(100, 21)
         Me.tb_TotalBytesB.TabIndex = 3
         '
         'GroupBox6
@@ -708,7 +708,7 @@ Partial Class Form1
         Me.GroupBox6.Controls.Add(Me.Label6)
         Me.GroupBox6.Controls.Add(Me.tb_ErrorPkts)
         Me.GroupBox6.Controls.Add(Me.tb_TotalBytes)
-        Me.GroupBox6.Location = New System.Drawing.Point(6, FLOW_PACKET_LENGTH)
+        Me.GroupBox6.Location = New System.Drawing.Point(6, 100)
         Me.GroupBox6.Name = "GroupBox6"
         Me.GroupBox6.Size = New System.Drawing.Size(213, 224)
         Me.GroupBox6.TabIndex = 2
@@ -756,7 +756,7 @@ Partial Class Form1
         Me.tb_TotalPkts.ForeColor = System.Drawing.Color.Green
         Me.tb_TotalPkts.Location = New System.Drawing.Point(12, 38)
         Me.tb_TotalPkts.Name = "tb_TotalPkts"
-        Me.tb_TotalPkts.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 21)
+        Me.tb_TotalPkts.Size = New System.Drawing.Size(100, 21)
         Me.tb_TotalPkts.TabIndex = 0
         '
         'tb_ErrorBytes
@@ -765,7 +765,7 @@ Partial Class Form1
         Me.tb_ErrorBytes.ForeColor = System.Drawing.Color.Red
         Me.tb_ErrorBytes.Location = New System.Drawing.Point(12, 185)
         Me.tb_ErrorBytes.Name = "tb_ErrorBytes"
-        Me.tb_ErrorBytes.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 21)
+        Me.tb_ErrorBytes.Size = New System.Drawing.Size(100, 21)
         Me.tb_ErrorBytes.TabIndex = 4
         '
         'Label7
@@ -801,7 +801,7 @@ Partial Class Form1
         Me.tb_ErrorPkts.ForeColor = System.Drawing.Color.Red
         Me.tb_ErrorPkts.Location = New System.Drawing.Point(12, 80)
         Me.tb_ErrorPkts.Name = "tb_ErrorPkts"
-        Me.tb_ErrorPkts.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 21)
+        Me.tb_ErrorPkts.Size = New System.Drawing.Size(100, 21)
         Me.tb_ErrorPkts.TabIndex = 1
         '
         'tb_TotalBytes
@@ -810,7 +810,7 @@ Partial Class Form1
         Me.tb_TotalBytes.ForeColor = System.Drawing.Color.Green
         Me.tb_TotalBytes.Location = New System.Drawing.Point(12, 142)
         Me.tb_TotalBytes.Name = "tb_TotalBytes"
-        Me.tb_TotalBytes.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 21)
+        Me.tb_TotalBytes.Size = New System.Drawing.Size(100, 21)
         Me.tb_TotalBytes.TabIndex = 3
         '
         'btStart
@@ -960,7 +960,7 @@ Partial Class Form1
         Me.lblVerifyB.ForeColor = System.Drawing.Color.Black
         Me.lblVerifyB.Location = New System.Drawing.Point(65, 143)
         Me.lblVerifyB.Name = "lblVerifyB"
-        Me.lblVerifyB.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 63)
+        Me.lblVerifyB.Size = New System.Drawing.Size(100, 63)
         Me.lblVerifyB.TabIndex = 5
         Me.lblVerifyB.Text = "OK"
         Me.lblVerifyB.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -972,7 +972,7 @@ Partial Class Form1
         Me.tbBytesFromA.Location = New System.Drawing.Point(65, 86)
         Me.tbBytesFromA.Name = "tbBytesFromA"
         Me.tbBytesFromA.ReadOnly = True
-        Me.tbBytesFromA.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 21)
+        Me.tbBytesFromA.Size = New System.Drawing.Size(100, 21)
         Me.tbBytesFromA.TabIndex = 1
         '
         'Label19
@@ -1008,7 +1008,7 @@ Partial Class Form1
         Me.tbBytesToA.ForeColor = System.Drawing.Color.Green
         Me.tbBytesToA.Location = New System.Drawing.Point(65, 41)
         Me.tbBytesToA.Name = "tbBytesToA"
-        Me.tbBytesToA.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 21)
+        Me.tbBytesToA.Size = New System.Drawing.Size(100, 21)
         Me.tbBytesToA.TabIndex = 0
         '
         'GroupBox12
@@ -1034,7 +1034,7 @@ Partial Class Form1
         Me.lblVerifyA.ForeColor = System.Drawing.Color.Black
         Me.lblVerifyA.Location = New System.Drawing.Point(56, 143)
         Me.lblVerifyA.Name = "lblVerifyA"
-        Me.lblVerifyA.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 63)
+        Me.lblVerifyA.Size = New System.Drawing.Size(100, 63)
         Me.lblVerifyA.TabIndex = 5
         Me.lblVerifyA.Text = "OK"
         Me.lblVerifyA.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -1046,7 +1046,7 @@ Partial Class Form1
         Me.tbBytesFromB.Location = New System.Drawing.Point(56, 86)
         Me.tbBytesFromB.Name = "tbBytesFromB"
         Me.tbBytesFromB.ReadOnly = True
-        Me.tbBytesFromB.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 21)
+        Me.tbBytesFromB.Size = New System.Drawing.Size(100, 21)
         Me.tbBytesFromB.TabIndex = 1
         '
         'Label26
@@ -1082,7 +1082,7 @@ Partial Class Form1
         Me.tbBytesToB.ForeColor = System.Drawing.Color.Green
         Me.tbBytesToB.Location = New System.Drawing.Point(56, 41)
         Me.tbBytesToB.Name = "tbBytesToB"
-        Me.tbBytesToB.Size = New System.Drawing.Size(FLOW_PACKET_LENGTH, 21)
+        Me.tbBytesToB.Size = New System.Drawing.Size(100, 21)
         Me.tbBytesToB.TabIndex = 0
         '
         'lblTotalDataLength

@@ -540,10 +540,9 @@ EndBinding:
         m_FlowSendLength_A = 0 '默认节点B已经开始接收
         m_FlowTrheadA_Stoped = False
         While True
-            ' FLOW_PACKET_LENGTH doubles here as a 100 ms timeout. While the event is set, the
-            ' wait returns at once. After Stop resets it, the wait times out within 100 ms and the
-            ' thread leaves the loop.
-            If Not m_FlowStartEvent_AtoB.WaitOne(FLOW_PACKET_LENGTH) Then
+            ' While the event is set, the wait returns at once. After Stop resets it, the wait
+            ' times out within 100 ms and the thread leaves the loop.
+            If Not m_FlowStartEvent_AtoB.WaitOne(100) Then
                 Exit While
             End If
 
@@ -578,7 +577,7 @@ EndBinding:
             End If
             ' The fixed pause caps each direction at one 100-byte packet per 100 ms, about 1,000
             ' bytes per second, so 200,000 bytes take at least 200 seconds.
-            Thread.Sleep(FLOW_PACKET_LENGTH)
+            Thread.Sleep(100)
         End While
         m_FlowTrheadA_Stoped = True
         StopCheck()
@@ -593,7 +592,7 @@ EndBinding:
         m_FlowSendLength_B = 0 '默认节点A已经开始接收
         m_FlowTrheadB_Stoped = False
         While True
-            If Not m_FlowStartEvent_BtoA.WaitOne(FLOW_PACKET_LENGTH) Then
+            If Not m_FlowStartEvent_BtoA.WaitOne(100) Then
                 Exit While
             End If
             ' This follows the same trimming and stop rules as the A-to-B loop, using B's counters
@@ -620,7 +619,7 @@ EndBinding:
                 End Try
                 Thread.Sleep(CRFUartDevice.GetTimeout(sp_B.BaudRate, snd_cnt))
             End If
-            Thread.Sleep(FLOW_PACKET_LENGTH)
+            Thread.Sleep(100)
         End While
         m_FlowTrheadB_Stoped = True
         StopCheck()

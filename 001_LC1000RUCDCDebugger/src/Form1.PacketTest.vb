@@ -203,10 +203,10 @@ Partial Public Class Form1
         Dim errBytesCount As Integer = 0
         Dim totalBytesCount As Integer = 0
         Dim errPerPktCount As Integer = 0
-        ' Waits up to FLOW_PACKET_LENGTH (100) milliseconds on the event. While it is set, WaitOne
+        ' Waits up to 100 milliseconds on the event. While it is set, WaitOne
         ' returns True at once. After Stop resets it, the next wait times out and the loop ends,
         ' so the thread finishes up to 100 ms after its current packet.
-        While m_TestStartEvent_AtoB.WaitOne(FLOW_PACKET_LENGTH)
+        While m_TestStartEvent_AtoB.WaitOne(100)
             ' Stale input on B is dropped so earlier bytes do not line up against this packet.
             frm.m_UartB.ClearInBuffer()
             frm.m_UartA.WriteDataToDevice(m_SendBufferA, m_SendBufferA.Length)
@@ -245,7 +245,7 @@ Partial Public Class Form1
         Dim errBytesCount As Integer = 0
         Dim totalBytesCount As Integer = 0
         Dim errPerPktCount As Integer = 0
-        While m_TestStartEvent_BtoA.WaitOne(FLOW_PACKET_LENGTH)
+        While m_TestStartEvent_BtoA.WaitOne(100)
             frm.m_UartA.ClearInBuffer()
             frm.m_UartB.WriteDataToDevice(m_SendBufferB, m_SendBufferB.Length)
             CRFUartDevice.DelayMillSecond(frm.m_UartB.GetTimeout(m_SendBufferA.Length))
