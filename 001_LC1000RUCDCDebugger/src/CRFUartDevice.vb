@@ -233,8 +233,8 @@ Public Class CRFUartDevice
         ' CByte(True) is 255 in Visual Basic, so the save flag is sent as 255 or 0.
         m_SendBuffer(FMT.SAVEFLAG) = CByte(issave)
         m_SendBuffer(FMT.CMD) = CByte(cmd)
-        ' END0 takes the packet length constant and END1 a fixed 10. Both are sent as set here.
-        m_SendBuffer(FMT.END0) = cstPKT_LEN
+        ' The packet ends with CR LF.
+        m_SendBuffer(FMT.END0) = 13
         m_SendBuffer(FMT.END1) = 10
 
         m_SendBuffer(FMT.LEN) = CByte(paramlen)

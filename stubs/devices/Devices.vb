@@ -66,7 +66,7 @@ Module Devices
         If p.Count > 1 AndAlso p(1) <> 0 AndAlso p(1) <> &HFF Then Return False
         If p.Count > 2 AndAlso Not IsCommand(p(2)) Then Return False
         If p.Count > 3 AndAlso p(3) > 7 Then Return False
-        If p.Count > 11 AndAlso p(11) <> PKT_LEN Then Return False
+        If p.Count > 11 AndAlso p(11) <> 13 Then Return False
         If p.Count >= PKT_LEN Then Return p(12) = 10 AndAlso Sum(p, PKT_LEN) = &HFF
         Return True
     End Function
