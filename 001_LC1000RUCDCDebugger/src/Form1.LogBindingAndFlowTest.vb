@@ -241,47 +241,47 @@ EndBinding:
     Private Sub btCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCheck.Click
         Dim opfile As OpenFileDialog = New OpenFileDialog()
         Dim opresult As DialogResult = opfile.ShowDialog()
-        Dim oBinStream As IO.StreamReader
-        Dim nBinFileStream As IO.FileStream
+        Dim hexReader As IO.StreamReader
+        Dim binStream As IO.FileStream
         Dim allContent As String
-        Dim arrLines As String()
+        Dim tokens As String()
         Dim num As Integer
         Dim value As Byte
         If opresult <> Windows.Forms.DialogResult.OK Then
             Return
         End If
 
-        oBinStream = New IO.StreamReader(opfile.FileName, System.Text.Encoding.Default)
+        hexReader = New IO.StreamReader(opfile.FileName, System.Text.Encoding.Default)
         ' The output is the input path with "_bin" appended, and an existing file of that name is
         ' overwritten. If it cannot be made, the input is closed and the reason shown.
         Try
-            nBinFileStream = New IO.FileStream(opfile.FileName & "_bin", IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+            binStream = New IO.FileStream(opfile.FileName & "_bin", IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
         Catch ex As Exception
-            oBinStream.Close()
+            hexReader.Close()
             MsgBox(ex.Message)
             Return
         End Try
 
-        allContent = oBinStream.ReadToEnd()
-        arrLines = Split(allContent, " ")
+        allContent = hexReader.ReadToEnd()
+        tokens = Split(allContent, " ")
 
         num = 0
         value = 0
         ' Each space-separated token of two hex digits, as the log writes them, is parsed as a byte,
         ' so "4F" gives 79. Other tokens, such as timestamps or the device labels A and B, are
         ' silently dropped.
-        For i As Integer = 0 To arrLines.Length - 1 Step 1
+        For i As Integer = 0 To tokens.Length - 1 Step 1
             Try
-                If arrLines(i).Length = 2 Then
-                    value = CType("&h" & arrLines(i), Byte)
-                    nBinFileStream.WriteByte(value)
+                If tokens(i).Length = 2 Then
+                    value = CType("&h" & tokens(i), Byte)
+                    binStream.WriteByte(value)
                 End If
             Catch ex As Exception
             End Try
         Next
 
-        oBinStream.Close()
-        nBinFileStream.Close()
+        hexReader.Close()
+        binStream.Close()
 
         MsgBox("Complete!")
     End Sub
@@ -322,7 +322,7 @@ EndBinding:
     End Sub
     Private Sub UpdateSendBytes_B(ByVal bytes As Integer)
         If tbBytesToA.InvokeRequired Then
-            Dim d As New dlUpdateSendBytes_A(AddressOf UpdateSendBytes_B)
+            Dim d As New dlUpdateSendBytes_B(AddressOf UpdateSendBytes_B)
             Me.Invoke(d, New Object() {bytes})
         Else
             tbBytesToA.Text = bytes
@@ -330,7 +330,7 @@ EndBinding:
     End Sub
     Private Sub UpdateRecvBytes_B(ByVal bytes As Integer)
         If tbBytesFromA.InvokeRequired Then
-            Dim d As New dlUpdateRecvBytes_A(AddressOf UpdateRecvBytes_B)
+            Dim d As New dlUpdateRecvBytes_B(AddressOf UpdateRecvBytes_B)
             Me.Invoke(d, New Object() {bytes})
         Else
             tbBytesFromA.Text = bytes
@@ -470,8 +470,8 @@ EndBinding:
                     ' Both flags start True and each thread clears only its own when it runs. In a
                     ' one-way test the idle direction's flag stays True, so StopCheck arms the
                     ' timer as soon as the single thread ends.
-                    m_FlowTrheadA_Stoped = True
-                    m_FlowTrheadB_Stoped = True
+                    m_FlowThreadA_Stopped = True
+                    m_FlowThreadB_Stopped = True
 
                     m_FlowStartEvent_AtoB.Set()
                     m_FlowStartEvent_BtoA.Set()
@@ -520,7 +520,7 @@ EndBinding:
         Else
             ' Verification is deferred until both directions have stopped. The one-second timer
             ' lets DataReceived keep filling the receive buffers before they are compared.
-            If m_FlowTrheadA_Stoped AndAlso m_FlowTrheadB_Stoped Then
+            If m_FlowThreadA_Stopped AndAlso m_FlowThreadB_Stopped Then
                 Timer1.Interval = 1000
                 Timer1.Enabled = True
             End If
@@ -538,7 +538,7 @@ EndBinding:
         ' The send count is reset again here because a restarted test reuses the same field as the
         ' previous run.
         m_FlowSendLength_A = 0 '默认节点B已经开始接收
-        m_FlowTrheadA_Stoped = False
+        m_FlowThreadA_Stopped = False
         While True
             ' While the event is set, the wait returns at once. After Stop resets it, the wait
             ' times out within 100 ms and the thread leaves the loop.
@@ -579,7 +579,7 @@ EndBinding:
             ' bytes per second, so 200,000 bytes take at least 200 seconds.
             Thread.Sleep(100)
         End While
-        m_FlowTrheadA_Stoped = True
+        m_FlowThreadA_Stopped = True
         StopCheck()
     End Sub
     Private Sub FlowTestProc_BToA(ByVal obj As Object)
@@ -590,7 +590,7 @@ EndBinding:
         Dim buffer As Byte() = New Byte(FLOW_PACKET_LENGTH - 1) {}
 
         m_FlowSendLength_B = 0 '默认节点A已经开始接收
-        m_FlowTrheadB_Stoped = False
+        m_FlowThreadB_Stopped = False
         While True
             If Not m_FlowStartEvent_BtoA.WaitOne(100) Then
                 Exit While
@@ -621,7 +621,7 @@ EndBinding:
             End If
             Thread.Sleep(100)
         End While
-        m_FlowTrheadB_Stoped = True
+        m_FlowThreadB_Stopped = True
         StopCheck()
     End Sub
 
@@ -687,10 +687,10 @@ EndBinding:
 
     Private Sub btExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btExport.Click
         Dim appPath As String = Application.StartupPath
-        Dim Astream As IO.FileStream
-        Dim Bstream As IO.FileStream
-        Dim Cstream As IO.FileStream
-        Dim Dstream As IO.FileStream
+        Dim ArecvStream As IO.FileStream
+        Dim BrecvStream As IO.FileStream
+        Dim AsendStream As IO.FileStream
+        Dim BsendStream As IO.FileStream
 
         Dim AsendFileName As String = appPath & "\A_send.dat"
         Dim ArecvFileName As String = appPath & "\A_recv.dat"
@@ -699,20 +699,20 @@ EndBinding:
 
         ' Each export overwrites the four files and writes only the bytes counted as sent or
         ' received. The rest of each 200,000-byte buffer is not written.
-        Cstream = New IO.FileStream(AsendFileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
-        Astream = New IO.FileStream(ArecvFileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
-        Dstream = New IO.FileStream(BsendFileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
-        Bstream = New IO.FileStream(BrecvFileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+        AsendStream = New IO.FileStream(AsendFileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+        ArecvStream = New IO.FileStream(ArecvFileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+        BsendStream = New IO.FileStream(BsendFileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+        BrecvStream = New IO.FileStream(BrecvFileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
 
-        Cstream.Write(m_FlowSendBufferA, 0, m_FlowSendLength_A)
-        Astream.Write(m_FlowRecvBufferA, 0, m_FlowRecvLength_A)
-        Dstream.Write(m_FlowSendBufferB, 0, m_FlowSendLength_B)
-        Bstream.Write(m_FlowRecvBufferB, 0, m_FlowRecvLength_B)
+        AsendStream.Write(m_FlowSendBufferA, 0, m_FlowSendLength_A)
+        ArecvStream.Write(m_FlowRecvBufferA, 0, m_FlowRecvLength_A)
+        BsendStream.Write(m_FlowSendBufferB, 0, m_FlowSendLength_B)
+        BrecvStream.Write(m_FlowRecvBufferB, 0, m_FlowRecvLength_B)
 
-        Cstream.Close()
-        Astream.Close()
-        Dstream.Close()
-        Bstream.Close()
+        AsendStream.Close()
+        ArecvStream.Close()
+        BsendStream.Close()
+        BrecvStream.Close()
 
         MsgBox("Export OK!")
     End Sub

@@ -63,8 +63,8 @@ Partial Public Class Form1
     ''' </summary>
     Private m_FlowThreadA As Threading.Thread = Nothing
     Private m_FlowThreadB As Threading.Thread = Nothing
-    Private m_FlowTrheadA_Stoped As Boolean = False
-    Private m_FlowTrheadB_Stoped As Boolean = False
+    Private m_FlowThreadA_Stopped As Boolean = False
+    Private m_FlowThreadB_Stopped As Boolean = False
     ''' <summary>
     ''' Declaring an array with upper bound N - 1 gives exactly N elements, so each of these four
     ''' flow buffers holds 200000 bytes, about 800000 bytes in all, allocated as soon as the form is
