@@ -284,9 +284,8 @@ Public Class CRFUartDevice
             readedBytes = m_DevicePort.BytesToRead
             If readedBytes >= cstPKT_LEN Then
 
-                readedBytes = cstPKT_LEN
                 ' Only one packet is read, and any extra bytes stay in the port buffer.
-                readedBytes = m_DevicePort.Read(m_RecvBuffer, 0, readedBytes)
+                readedBytes = m_DevicePort.Read(m_RecvBuffer, 0, cstPKT_LEN)
 
 
                 RaiseEvent ConfigReadFromDeviceNotify(m_RecvBuffer, readedBytes)
@@ -434,7 +433,7 @@ Public Class CRFUartDevice
     Public Function GetTXAddr() As String
         Array.Clear(m_ParamBuffer, 0, m_ParamBuffer.Length)
         If WriteConfigToDevice(CRFUartDevice.CMD.CMD_GET_TX_ADDR, 4, False, True) Then
-            Return String.Concat({m_ParamBuffer(3).ToString("X2"), " ", m_ParamBuffer(2).ToString("X2"), " ", m_ParamBuffer(1).ToString("X2"), " ", m_ParamBuffer(0).ToString("X2")})
+            Return m_ParamBuffer(3).ToString("X2") & " " & m_ParamBuffer(2).ToString("X2") & " " & m_ParamBuffer(1).ToString("X2") & " " & m_ParamBuffer(0).ToString("X2")
         End If
 
         Return ""
@@ -443,7 +442,7 @@ Public Class CRFUartDevice
     Public Function GetWorkMode(ByRef mode As Integer) As Boolean
         Array.Clear(m_ParamBuffer, 0, m_ParamBuffer.Length)
         If WriteConfigToDevice(CRFUartDevice.CMD.CMD_GET_WORK_MODE, 1, False, True) Then
-            mode = CInt(m_ParamBuffer(0))
+            mode = m_ParamBuffer(0)
             Return True
         End If
 
@@ -453,7 +452,7 @@ Public Class CRFUartDevice
     Public Function GetRFPower(ByRef power As Integer) As Boolean
         Array.Clear(m_ParamBuffer, 0, m_ParamBuffer.Length)
         If WriteConfigToDevice(CRFUartDevice.CMD.CMD_GET_RF_POWER, 1, False, True) Then
-            power = CInt(m_ParamBuffer(0))
+            power = m_ParamBuffer(0)
             Return True
         End If
 
@@ -463,7 +462,7 @@ Public Class CRFUartDevice
     Public Function GetLocalAddress() As String
         Array.Clear(m_ParamBuffer, 0, m_ParamBuffer.Length)
         If WriteConfigToDevice(CRFUartDevice.CMD.CMD_GET_DEV_ADDR, 4, False, True) Then
-            Return String.Concat({m_ParamBuffer(3).ToString("X2"), " ", m_ParamBuffer(2).ToString("X2"), " ", m_ParamBuffer(1).ToString("X2"), " ", m_ParamBuffer(0).ToString("X2")})
+            Return m_ParamBuffer(3).ToString("X2") & " " & m_ParamBuffer(2).ToString("X2") & " " & m_ParamBuffer(1).ToString("X2") & " " & m_ParamBuffer(0).ToString("X2")
         End If
 
         Return ""

@@ -245,7 +245,6 @@ EndBinding:
         Dim binStream As IO.FileStream
         Dim allContent As String
         Dim tokens As String()
-        Dim num As Integer
         Dim value As Byte
         If opresult <> Windows.Forms.DialogResult.OK Then
             Return
@@ -265,7 +264,6 @@ EndBinding:
         allContent = hexReader.ReadToEnd()
         tokens = Split(allContent, " ")
 
-        num = 0
         value = 0
         ' Each space-separated token of two hex digits, as the log writes them, is parsed as a byte,
         ' so "4F" gives 79. Other tokens, such as timestamps or the device labels A and B, are
@@ -528,12 +526,9 @@ EndBinding:
     End Sub
 
     Private Sub FlowTestProc_AToB(ByVal obj As Object)
-        Dim _this As Form1 = CType(obj, Form1)
         Dim snd_cnt As Integer = 0 '不能超过MAX_DATA_PACKET_LEN，因为底层接口存在超时溢出
         Dim sum As Integer = 0
-        Dim len As Integer = 0
         Dim buffer As Byte() = New Byte(FLOW_PACKET_LENGTH - 1) {}
-        Dim ctsa2b As Boolean = False
 
         ' The send count is reset again here because a restarted test reuses the same field as the
         ' previous run.
@@ -560,8 +555,7 @@ EndBinding:
 
             ' A packet is written only while CTS is low. When CTS is high the pass writes nothing
             ' and the same offset is retried after the 100 ms pause, so no data is skipped.
-            ctsa2b = sp_A.CtsHolding
-            If Not ctsa2b Then
+            If Not sp_A.CtsHolding Then
                 '模拟从Relay状态开始发送数据
                 Array.Copy(m_FlowSendBufferA, m_FlowSendLength_A, buffer, 0, snd_cnt)
                 Try
@@ -571,7 +565,6 @@ EndBinding:
                     m_FlowSendLength_A += snd_cnt
                     UpdateSendBytes_A(m_FlowSendLength_A)
                 Catch exp As Exception
-                    Dim msg As String = exp.Message
                 End Try
                 Thread.Sleep(CRFUartDevice.GetTimeout(sp_A.BaudRate, snd_cnt))
             End If
@@ -583,10 +576,8 @@ EndBinding:
         StopCheck()
     End Sub
     Private Sub FlowTestProc_BToA(ByVal obj As Object)
-        Dim _this As Form1 = CType(obj, Form1)
         Dim snd_cnt As Integer = 0 '不能超过MAX_DATA_PACKET_LEN，因为底层接口存在超时溢出
         Dim sum As Integer = 0
-        Dim len As Integer = 0
         Dim buffer As Byte() = New Byte(FLOW_PACKET_LENGTH - 1) {}
 
         m_FlowSendLength_B = 0 '默认节点A已经开始接收
@@ -615,7 +606,6 @@ EndBinding:
                     m_FlowSendLength_B += snd_cnt
                     UpdateSendBytes_B(m_FlowSendLength_B)
                 Catch exp As Exception
-                    Dim msg As String = exp.Message
                 End Try
                 Thread.Sleep(CRFUartDevice.GetTimeout(sp_B.BaudRate, snd_cnt))
             End If

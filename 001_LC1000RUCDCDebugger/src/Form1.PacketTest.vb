@@ -202,7 +202,6 @@ Partial Public Class Form1
         Dim totalPktCount As Integer = 0
         Dim errBytesCount As Integer = 0
         Dim totalBytesCount As Integer = 0
-        Dim errPerPktCount As Integer = 0
         ' Waits up to 100 milliseconds on the event. While it is set, WaitOne
         ' returns True at once. After Stop resets it, the next wait times out and the loop ends,
         ' so the thread finishes up to 100 ms after its current packet.
@@ -244,7 +243,6 @@ Partial Public Class Form1
         Dim totalPktCount As Integer = 0
         Dim errBytesCount As Integer = 0
         Dim totalBytesCount As Integer = 0
-        Dim errPerPktCount As Integer = 0
         While m_TestStartEvent_BtoA.WaitOne(100)
             frm.m_UartA.ClearInBuffer()
             frm.m_UartB.WriteDataToDevice(m_SendBufferB, m_SendBufferB.Length)
