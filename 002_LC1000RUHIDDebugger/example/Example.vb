@@ -1,4 +1,4 @@
-' One short example of part 002: lists the modules, opens the first, prints its IDN and version,
+' One short example of the HID part: lists the modules, opens the first, prints its IDN and version,
 ' sets the sleep time given on the command line and reads it back, writes a few bytes and reads
 ' them back, and closes, all through mdl_LC1000UDeclare.
 Module Example

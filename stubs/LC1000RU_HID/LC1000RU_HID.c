@@ -1,7 +1,7 @@
 /*
  * Stand-in for LC1000RU_HID.dll, the modules' HID driver DLL for Windows, which can't be had here;
  * it is not the driver. Built to libLC1000RU_HID.so, which Mono loads for Lib "LC1000RU_HID.dll".
- * It stands in for one attached module and holds only the functions that part 002's example calls,
+ * It stands in for one attached module and holds only the functions that the HID part's example calls,
  * with the signatures of their Declare lines in mdl_LC1000UDeclare.vb. What is written comes back,
  * as over a loop-back plug. Build: gcc -shared -fPIC -o libLC1000RU_HID.so LC1000RU_HID.c
  */

@@ -1,4 +1,4 @@
-' Part 002: the Declares of mdl_LC1000UDeclare called as its example calls them.
+' The HID part: the Declares of mdl_LC1000UDeclare called as its example calls them.
 Public Class HidTests
 
     <Fact>
