@@ -470,9 +470,9 @@ Public Class CRFUartDevice
 
     Public Function GetIDN() As String
         Array.Clear(m_ParamBuffer, 0, m_ParamBuffer.Length)
-        If WriteConfigToDevice(CRFUartDevice.CMD.CMD_GET_IDN, 7, False, True) Then
+        If WriteConfigToDevice(CRFUartDevice.CMD.CMD_GET_IDN, cstPARAM_MAX_LEN, False, True) Then
             ' Always seven ASCII characters, including any zero bytes in the reply.
-            Return New String(System.Text.Encoding.ASCII.GetChars(m_ParamBuffer, 0, 7))
+            Return New String(System.Text.Encoding.ASCII.GetChars(m_ParamBuffer, 0, cstPARAM_MAX_LEN))
         End If
 
         Return ""

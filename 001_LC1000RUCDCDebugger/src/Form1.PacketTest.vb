@@ -246,7 +246,7 @@ Partial Public Class Form1
         While m_TestStartEvent_BtoA.WaitOne(100)
             frm.m_UartA.ClearInBuffer()
             frm.m_UartB.WriteDataToDevice(m_SendBufferB, m_SendBufferB.Length)
-            CRFUartDevice.DelayMillSecond(frm.m_UartB.GetTimeout(m_SendBufferA.Length))
+            CRFUartDevice.DelayMillSecond(frm.m_UartB.GetTimeout(m_SendBufferB.Length))
             CRFUartDevice.DelayMillSecond(20)
             Array.Clear(m_RecvBufferA, 0, m_RecvBufferA.Length)
             frm.m_UartA.ReceiveDataFromDevice(m_RecvBufferA, m_RecvBufferA.Length)
